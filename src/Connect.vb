@@ -258,6 +258,12 @@ Partial Public Class Connect
         End If
     End Sub
 
+    Private Sub menuw()
+        'ワークシートのメニューに一時的なボタンを追加（OnBeginShutdownで削除）
+        MyCmdBar = applicationObject9.CommandBars("Worksheet Menu Bar").Controls.Add(Type:=MsoControlType.msoControlButton, Temporary:=True)
+        MyCmdBar.Caption = "名前の編集"
+    End Sub
+
     Private Function MidDX(ByRef str5 As String) As String
         '提取字符串第5个字符和第24个字符的
         Dim xx As Integer
@@ -276,7 +282,7 @@ Partial Public Class Connect
     End Function
 
 End Class
-Public Class ExcelSelectionWatcher
+Partial Public Class ExcelSelectionWatcher
     Public WithEvents myAppQ As Microsoft.Office.Interop.Excel.Application
     Public mform As Form3
     Private Sub myAppQ_SheetSelectionChange_1(ByVal Sh As Object, ByVal Target As Microsoft.Office.Interop.Excel.Range) Handles myAppQ.SheetSelectionChange

@@ -2,9 +2,7 @@ Imports Extensibility
 Imports Microsoft.Office.Core
 Imports Excel = Microsoft.Office.Interop.Excel
 
-Class ExcelSelectionWatcher
-    Public WithEvents myAppQ As Excel.Application
-    Public mform As Form3
+Partial Class ExcelSelectionWatcher
     ''' <summary>
     ''' Handles WorkbookActivate, not WorkbookOpen, so this runs each time any workbook gains
     ''' focus, including repeats.

@@ -475,6 +475,117 @@ Public Class Form1
     End Sub
         
     
+    ''' <summary>
+    ''' Reads the active workbook's names in order, at most LimitNameNumber of them, into the grid of
+    ''' their kind: 1 参照範囲, 2 文字列, 3 数値, 4 計算式. Row r of kind k also goes into NameA to
+    ''' NameD as (r, 0) the name and (r, 1) the definition without "="; iia(k) counts the rows.
+    ''' </summary>
+    Public Sub Name_Data_Load()
+        Dim k, n As Integer
+        Dim nm, v As Object
+        Dim dstr As String
+        Dim tables() As DataTable = {Nothing, tCust, tCust2, tCust3, tCust4}
+        For k = 1 To 4
+            tables(k).Clear()
+            Array.Clear(Choose(k, NameA, NameB, NameC, NameD), 0, (LimitNameNumberP + 1) * 3)
+            iia(k) = 0
+        Next
+        n = 0
+        For Each nm In applicationObject9.ActiveWorkbook.Names
+            If n >= LimitNameNumber Then Exit For
+            n += 1
+            dstr = Mid(nm.Value, 2)
+            v = Nothing
+            k = 4
+            Try
+                '参照範囲なら左上のセルの値
+                v = nm.RefersToRange.Cells(1, 1).Value
+                k = 1
+            Catch ex As Exception
+            End Try
+            If k = 4 Then
+                If dstr Like """*""" AndAlso Not Mid(dstr, 2, Len(dstr) - 2).Replace("""""", "").Contains("""") Then
+                    k = 2
+                ElseIf IsNumeric(dstr) Then
+                    k = 3
+                Else
+                    v = applicationObject9.Evaluate(nm.Value)
+                End If
+            End If
+            'エラー値は文字列で表示
+            If TypeOf v Is Integer Then v = CVErrNumToMsg(v)
+            Dim names(,) As Object = Choose(k, NameA, NameB, NameC, NameD)
+            names(iia(k), 0) = nm.Name
+            names(iia(k), 1) = dstr
+            iia(k) += 1
+            If k = 1 OrElse k = 4 Then
+                tables(k).Rows.Add(False, nm.Name, dstr, v)
+            Else
+                tables(k).Rows.Add(False, nm.Name, dstr)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Commits an edit still open in any of the four grids to its table.
+    ''' </summary>
+    Private Sub End_Grid_Edit()
+        For Each grid As DataGrid In New DataGrid() {DataGrid1, DataGrid2, DataGrid3, DataGrid4}
+            Me.BindingContext(grid.DataSource, grid.DataMember).EndCurrentEdit()
+        Next
+    End Sub
+
+    '選択された名前をブックから消去
+    Private Sub Select_Name_Delete()
+        Dim row As DataRow
+        Call End_Grid_Edit()
+        For Each t As DataTable In New DataTable() {tCust, tCust2, tCust3, tCust4}
+            For Each row In t.Rows
+                If row("選択").Equals(True) Then
+                    Try
+                        applicationObject9.ActiveWorkbook.Names.Item(row("名前")).Delete()
+                    Catch ex As Exception
+                    End Try
+                End If
+            Next
+        Next
+    End Sub
+
+    '全消去: 一覧の名前をすべて選択して消去
+    Private Sub Button3_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim row As DataRow
+        For Each t As DataTable In New DataTable() {tCust, tCust2, tCust3, tCust4}
+            For Each row In t.Rows
+                row("選択") = True
+            Next
+        Next
+        Call Select_Name_Delete() '名前消去
+        Call Name_Data_Load() '名前データロード
+    End Sub
+
+    '更新: 各行の定義を R1C1 形式で書き戻す
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim row As DataRow
+        Dim nstr As String
+        Dim dval As Object
+        Call End_Grid_Edit()
+        For Each t As DataTable In New DataTable() {tCust, tCust2, tCust3, tCust4}
+            For Each row In t.Rows
+                nstr = row("名前")
+                dval = "=" & row(2)
+                If applicationObject9.Application.ReferenceStyle = Excel.XlReferenceStyle.xlA1 Then
+                    dval = applicationObject9.Application.ConvertFormula(dval, Excel.XlReferenceStyle.xlA1, Excel.XlReferenceStyle.xlR1C1)
+                End If
+                If TypeOf dval Is String Then
+                    NameSet(nstr, dval, "")
+                Else
+                    MsgBox("範囲が" & CVErrNumToMsg(dval) & "でのエラーの為、名前が設定できません", , "エラー")
+                End If
+            Next
+        Next
+        Call Name_Data_Load() '名前データロード
+    End Sub
+
     Private Sub Button4_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Me.Close()
     End Sub

@@ -369,6 +369,21 @@ Public Class Form3
         Setup_App_XEvent(Me)
     End Sub
 
+    ''' <summary>
+    ''' The workbook brought to the front raises no SheetSelectionChange of its own: selecting its
+    ''' selection again lets that handler write it into TextBox4.
+    ''' </summary>
+    Public Sub openwb(ByVal Wb As Object)
+        Wb.Application.Selection.Select()
+    End Sub
+
+    ''' <summary>
+    ''' The picked range belongs to the workbook that leaves the front, so it is dropped.
+    ''' </summary>
+    Public Sub closewb(ByVal Wb As Object)
+        TextBox4.Text = ""
+    End Sub
+
     Private Sub Button37_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         TextBox2.Text = ""
     End Sub

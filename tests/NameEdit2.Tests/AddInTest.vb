@@ -1,0 +1,68 @@
+Imports Microsoft.Win32
+Imports Extensibility
+Imports Excel = Microsoft.Office.Interop.Excel
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Excel's part for the tests: a clean registry, an Excel stand-in with one book, the add-in
+''' connected as Excel connects it, and a timer that answers the dialogs that the add-in shows.
+''' </summary>
+Public MustInherit Class AddInTest
+    Implements IDisposable
+
+    Protected ReadOnly App As New Excel.Application
+    Protected ReadOnly Book As Excel.Workbook
+    Protected ReadOnly AddIn As New Connect
+    Protected Custom As Array = New Object() {}
+
+    Protected Sub New()
+        Registry.CurrentUser.DeleteSubKeyTree("Software\LANLARO", False)
+        Registry.CurrentUser.DeleteSubKeyTree("Software\ORI", False)
+        Book = App.Workbooks.Add()
+    End Sub
+
+    Protected Sub Start()
+        AddIn.OnConnection(App, ext_ConnectMode.ext_cm_Startup, Nothing, Custom)
+        AddIn.OnStartupComplete(Custom)
+    End Sub
+
+    Protected Function MenuButtons() As List(Of Microsoft.Office.Core.CommandBarButton)
+        Return App.CommandBars("Worksheet Menu Bar").Controls.Cast(Of Microsoft.Office.Core.CommandBarButton)().ToList()
+    End Function
+
+    Protected Function Open(Of T As Form)() As List(Of T)
+        Return Application.OpenForms.OfType(Of T)().ToList()
+    End Function
+
+    ''' <summary>Runs the action; each dialog that it opens is recorded (title and text) and answered with the button of that text, or closed.</summary>
+    Protected Function Answering(ByVal action As Action, Optional ByVal answer As String = Nothing) As List(Of String)
+        Dim seen As New List(Of String)
+        Using timer As New Timer With {.Interval = 50}
+            AddHandler timer.Tick,
+                Sub()
+                    For Each dialog As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
+                        Dim controls = dialog.Controls.Cast(Of Control)().ToList()
+                        seen.Add(dialog.Text & ":" & String.Join("|", controls.Select(Function(c) c.Text)))
+                        Dim button As Button = controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = answer)
+                        If button IsNot Nothing Then button.PerformClick() Else dialog.Close()
+                    Next
+                End Sub
+            timer.Start()
+            action()
+        End Using
+        Return seen
+    End Function
+
+    ''' <summary>Clicks the menu button as a new user does (the version dialog closed) and gives the list.</summary>
+    Protected Function OpenList() As Form1
+        Answering(Sub() MenuButtons()(0).Execute())
+        Return Open(Of Form1)().Single()
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            f.Close()
+        Next
+    End Sub
+End Class
