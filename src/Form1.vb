@@ -527,10 +527,12 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Commits an edit still open in any of the four grids to its table.
+    ''' Commits a text edit still open in any of the four grids to its table.
     ''' </summary>
     Private Sub End_Grid_Edit()
         For Each grid As DataGrid In New DataGrid() {DataGrid1, DataGrid2, DataGrid3, DataGrid4}
+            Dim column As DataGridColumnStyle = grid.TableStyles(0).GridColumnStyles(grid.CurrentCell.ColumnNumber)
+            If TypeOf column Is DataGridTextBoxColumn Then grid.EndEdit(column, grid.CurrentCell.RowNumber, False)
             Me.BindingContext(grid.DataSource, grid.DataMember).EndCurrentEdit()
         Next
     End Sub

@@ -326,7 +326,10 @@ Namespace Microsoft.Office.Interop.Excel
         ''' <summary>The cells that the name refers to; a name that is not a reference throws.</summary>
         Public ReadOnly Property RefersToRange As Range
             Get
-                Return New Range(book, definition.Ranges.First())
+                Dim sheet As IXLWorksheet = Nothing
+                Dim cells As IXLRange = book.Book.RangeFromFullAddress(definition.RefersTo, sheet)
+                If cells Is Nothing Then Throw New System.Runtime.InteropServices.COMException("Not a reference: " & Value)
+                Return New Range(book, cells)
             End Get
         End Property
 
