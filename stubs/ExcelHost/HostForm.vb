@@ -61,10 +61,11 @@ Public Class HostForm
         ShowSheet()
     End Sub
 
-    ''' <summary>Shows the active sheet's values, with its selection.</summary>
+    ''' <summary>Shows the active sheet's values.</summary>
     Private Sub ShowSheet()
         Dim ws As Worksheet = app.ActiveSheet
         showing = True
+        sheet.ClearSelection()
         For r As Integer = 1 To Rows
             sheet.Rows(r - 1).HeaderCell.Value = CStr(r)
             For c As Integer = 1 To Columns

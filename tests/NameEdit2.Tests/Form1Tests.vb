@@ -62,7 +62,8 @@ Public Class Form1Tests
         Dim f1 As Form1 = OpenList()
         Assert.True(f1.CheckBox1.Checked)
         Assert.Equal(1, {f1.DataGrid1, f1.DataGrid3, f1.DataGrid4}.Select(Function(g) g.Height).Distinct().Count())
-        f1.CheckBox1.Checked = False
+        f1.Splitter1.GetType().GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f1.Splitter1, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+        Assert.False(f1.CheckBox1.Checked)
         f1.Size = New Drawing.Size(700, 640)
         f1.DesktopLocation = New Drawing.Point(30, 40)
         f1.DataGrid1.Height = 60
@@ -72,5 +73,14 @@ Public Class Form1Tests
         Assert.Equal(New Drawing.Point(30, 40), again.DesktopLocation)
         Assert.Equal(60, again.DataGrid1.Height)
         Assert.False(again.CheckBox1.Checked)
+    End Sub
+
+    <Fact>
+    Public Sub ReloadShowsNamesDefinedSinceAndVersionShowsForm4()
+        Dim f1 As Form1 = OpenList()
+        Define("later", "=""x""")
+        f1.Button2.PerformClick()
+        Assert.Equal({"later", "str"}, Rows(f1.DataGrid2).Select(Function(r) r("名前")))
+        Assert.StartsWith("バージョン情報:", Answering(Sub() f1.Button15.PerformClick()).Single())
     End Sub
 End Class
