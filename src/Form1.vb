@@ -173,6 +173,10 @@ Public Class Form1
     Dim tCust2 As New DataTable("Customers2")
     Dim tCust3 As New DataTable("Customers3")
     Dim tCust4 As New DataTable("Customers4")
+    ''' <summary>
+    ''' The four grids' tables, 参照範囲, 文字列, 数値 and 計算式, in the order of DataGrid1 to DataGrid4.
+    ''' </summary>
+    Dim tCusts() As DataTable = {tCust, tCust2, tCust3, tCust4}
 
     Private Sub SetUp()
 
@@ -484,9 +488,8 @@ Public Class Form1
         Dim k, n As Integer
         Dim nm, v As Object
         Dim dstr As String
-        Dim tables() As DataTable = {Nothing, tCust, tCust2, tCust3, tCust4}
         For k = 1 To 4
-            tables(k).Clear()
+            tCusts(k - 1).Clear()
             Array.Clear(Choose(k, NameA, NameB, NameC, NameD), 0, (LimitNameNumberP + 1) * 3)
             iia(k) = 0
         Next
@@ -519,9 +522,9 @@ Public Class Form1
             names(iia(k), 1) = dstr
             iia(k) += 1
             If k = 1 OrElse k = 4 Then
-                tables(k).Rows.Add(False, nm.Name, dstr, v)
+                tCusts(k - 1).Rows.Add(False, nm.Name, dstr, v)
             Else
-                tables(k).Rows.Add(False, nm.Name, dstr)
+                tCusts(k - 1).Rows.Add(False, nm.Name, dstr)
             End If
         Next
     End Sub
@@ -541,7 +544,7 @@ Public Class Form1
     Private Sub Select_Name_Delete()
         Dim row As DataRow
         Call End_Grid_Edit()
-        For Each t As DataTable In New DataTable() {tCust, tCust2, tCust3, tCust4}
+        For Each t As DataTable In tCusts
             For Each row In t.Rows
                 If row("選択").Equals(True) Then
                     Try
@@ -556,7 +559,7 @@ Public Class Form1
     '全消去: 一覧の名前をすべて選択して消去
     Private Sub Button3_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim row As DataRow
-        For Each t As DataTable In New DataTable() {tCust, tCust2, tCust3, tCust4}
+        For Each t As DataTable In tCusts
             For Each row In t.Rows
                 row("選択") = True
             Next
@@ -571,7 +574,7 @@ Public Class Form1
         Dim nstr As String
         Dim dval As Object
         Call End_Grid_Edit()
-        For Each t As DataTable In New DataTable() {tCust, tCust2, tCust3, tCust4}
+        For Each t As DataTable In tCusts
             For Each row In t.Rows
                 nstr = row("名前")
                 dval = "=" & row(2)
