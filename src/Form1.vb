@@ -213,7 +213,7 @@ Public Class Form1
         With tsCust
             .MappingName = "Customers"
             .RowHeadersVisible = True
-            tsBool = New DataGridBoolColumn
+            tsBool = New ExistingRowBoolColumn
             With tsBool
                 .MappingName = "選択"
                 .HeaderText = "選択"
@@ -255,7 +255,7 @@ Public Class Form1
         With tsCust2
             .MappingName = "Customers2"
             .RowHeadersVisible = True
-            tsBoolC1 = New DataGridBoolColumn
+            tsBoolC1 = New ExistingRowBoolColumn
             With tsBoolC1
                 .MappingName = "選択"
                 .HeaderText = "選択"
@@ -286,7 +286,7 @@ Public Class Form1
         With tsCust3
             .MappingName = "Customers3"
             .RowHeadersVisible = True
-            tsBoolC2 = New DataGridBoolColumn
+            tsBoolC2 = New ExistingRowBoolColumn
             With tsBoolC2
                 .MappingName = "選択"
                 .HeaderText = "選択"
@@ -317,7 +317,7 @@ Public Class Form1
         With tsCust4
             .MappingName = "Customers4"
             .RowHeadersVisible = True
-            tsBoolC3 = New DataGridBoolColumn
+            tsBoolC3 = New ExistingRowBoolColumn
             With tsBoolC3
                 .MappingName = "選択"
                 .HeaderText = "選択"
@@ -576,6 +576,8 @@ Public Class Form1
         Call End_Grid_Edit()
         For Each t As DataTable In tCusts
             For Each row In t.Rows
+                ' Mono's grid keeps a row for a click into the new row's cells: a row without a name is skipped.
+                If row.IsNull("名前") Then Continue For
                 nstr = row("名前")
                 dval = "=" & row(2)
                 If applicationObject9.Application.ReferenceStyle = Excel.XlReferenceStyle.xlA1 Then
@@ -670,5 +672,17 @@ Public Class Form1
 
     Private Sub Splitter4_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Splitter4.MouseDown
         CheckBox1.Checked = False
+    End Sub
+End Class
+
+''' <summary>
+''' The 選択 column. Mono's DataGridBoolColumn writes its check box back when the focus leaves the
+''' grid, also to row 0 of an empty table, which throws: a row that the list doesn't hold is skipped.
+''' </summary>
+Friend Class ExistingRowBoolColumn
+    Inherits DataGridBoolColumn
+
+    Protected Overrides Sub SetColumnValueAtRow(ByVal lm As CurrencyManager, ByVal row As Integer, ByVal value As Object)
+        If row < lm.Count Then MyBase.SetColumnValueAtRow(lm, row, value)
     End Sub
 End Class

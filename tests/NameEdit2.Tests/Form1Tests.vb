@@ -35,6 +35,31 @@ Public Class Form1Tests
         Assert.Empty(Rows(f1.DataGrid3))
     End Sub
 
+    ''' <summary>The 文字列 grid is empty; the focus goes in and out of the grids, and a click into its 名前 cell is followed by 更新.</summary>
+    <Fact>
+    Public Sub ClicksInAndOutOfAnEmptyGridThrowNothingAndATickStillDeletes()
+        Book.Names.Item("str").Delete()
+        Dim f1 As Form1 = OpenList()
+        For Each c As Control In New Control() {f1.DataGrid2, f1.Button2, f1.DataGrid1, f1.DataGrid2, f1.DataGrid3}
+            c.Focus()
+            Application.DoEvents()
+        Next
+        Click(f1.DataGrid2, 0, 1)
+        Click(f1.DataGrid2, 0, 0)
+        f1.Button7.Focus()
+        f1.Button7.PerformClick()
+        f1.DataGrid3.Focus()
+        Click(f1.DataGrid3, 0, 0)
+        f1.Button6.Focus()
+        f1.Button6.PerformClick()
+        Assert.Equal({"div", "rng", "twice"}, Book.Names.Cast(Of Object)().Select(Function(n) n.Name))
+    End Sub
+
+    Private Shared Sub Click(ByVal grid As DataGrid, ByVal row As Integer, ByVal column As Integer)
+        Dim cell As Drawing.Rectangle = grid.GetCellBounds(row, column)
+        grid.GetType().GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)})
+    End Sub
+
     <Fact>
     Public Sub DeleteAllLeavesNoName()
         Dim f1 As Form1 = OpenList()
