@@ -347,9 +347,9 @@ Public Class Form3
     End Sub
 
     Private Sub Button35_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button35.Click
-        ' This restores the full dialog, copies the picked range into the value field, and unhooks
-        ' the events hooked by Button36.
-        Me.Height = 304
+        ' This restores the full dialog to the height that Button36 kept, copies the picked range
+        ' into the value field, and unhooks the events hooked by Button36.
+        Me.Height = PickerHeight
         TextBox4.Visible = False
         Button35.Visible = False
         TextBox2.Text = TextBox4.Text
@@ -357,11 +357,15 @@ Public Class Form3
         Remove_App_XEvent()
     End Sub
 
+    ''' <summary>The dialog's height before Button36 shrank it, as the font scaled it.</summary>
+    Private PickerHeight As Integer
+
     ''' <summary>
     ''' This shrinks the dialog to a strip around TextBox4 and hooks the application events used for
     ''' picking a range. Button35 must be used to undo both.
     ''' </summary>
     Private Sub Button36_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button36.Click
+        PickerHeight = Me.Height
         Me.Height = 48
         TextBox4.Visible = True
         Button35.Visible = True

@@ -37,11 +37,14 @@ Public Class Form3Tests
         Assert.Equal("=Sheet1!$A$1", f3.TextBox4.Text)
     End Sub
 
+    ''' <summary>The dialog is as tall as a larger font scales it; the picker gives that height back.</summary>
     <Fact>
     Public Sub PickedRangeGoesIntoTheValueAndThePickerLetsGo()
+        f3.Height = 450
         f3.Button36.PerformClick()
         Book.ActiveSheet.Range("C5").Select()
         f3.Button35.PerformClick()
+        Assert.Equal(450, f3.Height)
         Assert.Equal("=Sheet1!$C$5", f3.TextBox2.Text)
         Book.ActiveSheet.Range("A2").Select()
         Assert.Equal("=Sheet1!$C$5", f3.TextBox4.Text)
