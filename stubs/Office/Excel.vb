@@ -282,12 +282,24 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        ''' <summary>Defines a name, or changes the definition of one that exists; a formula that does not parse throws.</summary>
+        ''' <summary>Defines a name, or changes the definition of one that exists; a name that Excel refuses or a formula that does not parse throws.</summary>
         Public Function Add(Optional ByVal Name As Object = Nothing, Optional ByVal RefersToR1C1 As Object = Nothing) As Name
+            If Not IsValidName(CStr(Name)) Then Throw New System.Runtime.InteropServices.COMException("The name is not valid: " & CStr(Name))
             Dim formula As String = CStr(RefersToR1C1)
             formula = FormulaConverter.ToA1(If(formula.StartsWith("="), formula.Substring(1), formula), 1, 1)
             If book.Book.DefinedNames.Contains(CStr(Name)) Then book.Book.DefinedNames.Delete(CStr(Name))
             Return New Name(book, book.Book.DefinedNames.Add(CStr(Name), formula))
+        End Function
+
+        ''' <summary>
+        ''' Excel's rules for a defined name: at most 255 characters, beginning with a letter, "_" or "\",
+        ''' then letters, digits, "_", "." or "\"; no cell reference in A1 or R1C1 form (R and C alone too).
+        ''' </summary>
+        Private Shared Function IsValidName(ByVal text As String) As Boolean
+            If String.IsNullOrEmpty(text) OrElse text.Length > 255 Then Return False
+            If Not (Char.IsLetter(text(0)) OrElse "_\".Contains(text(0))) Then Return False
+            If Not text.All(Function(c) Char.IsLetterOrDigit(c) OrElse "_.\".Contains(c)) Then Return False
+            Return Not XLHelper.IsValidA1Address(text) AndAlso Not XLHelper.IsValidRCAddress(text)
         End Function
 
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator

@@ -31,7 +31,7 @@ Public Class ConnectTests
         key.SetValue("DOC949", "PXDW&ES")
         key.SetValue("DOC948", EncodeDateABC(CStr(Today.AddDays(-daysAgo))))
         For i As Integer = 1 To 60
-            Define("n" & i, "=" & i)
+            Define("n_" & i, "=" & i)
         Next
         Start()
         Dim f1 As Form1 = OpenList()

@@ -52,10 +52,10 @@ Public Class Form3Tests
 
     <Fact>
     Public Sub DefineStoresA1InputAsR1C1()
-        f3.TextBox1.Text = "area"
+        f3.TextBox1.Text = "税率_2"
         f3.TextBox2.Text = "Sheet1!$B$1:$C$4"
         Assert.Empty(Answering(Sub() f3.Button2.PerformClick()))
-        Assert.Equal("=Sheet1!R1C2:R4C3", Book.Names.Item("area").RefersToR1C1)
+        Assert.Equal("=Sheet1!R1C2:R4C3", Book.Names.Item("税率_2").RefersToR1C1)
     End Sub
 
     <Fact>
@@ -67,6 +67,9 @@ Public Class Form3Tests
         Assert.Contains("名前のデータが設定されていません", Answering(Sub() f3.Button2.PerformClick()).Single())
         f3.TextBox2.Text = "Sheet1!$A$1:"
         Assert.Contains("範囲が#VALUE!でのエラーの為", Answering(Sub() f3.Button2.PerformClick()).Single())
+        f3.TextBox1.Text = "Tax+"
+        f3.TextBox2.Text = "Sheet1!$C$3"
+        Assert.Contains("not valid", Answering(Sub() f3.Button2.PerformClick()).Single())
         Assert.Equal(1, Book.Names.Count)
     End Sub
 
