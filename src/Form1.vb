@@ -163,6 +163,13 @@ Public Class Form1
         Module2.SavedGdValues(4) = DataGrid4.Height '高さゲット
         Module2.XWindowState = Me.WindowState
         Module2.XAveCheck = CheckBox1.Checked
+        If Me.WindowState = FormWindowState.Minimized Then
+            ' A minimized window's place and size are not the ones to open with again: its normal
+            ' bounds are kept, and it opens normal.
+            Module2.xyPoint = Me.RestoreBounds.Location
+            Module2.XSize = Me.RestoreBounds.Size
+            Module2.XWindowState = FormWindowState.Normal
+        End If
     End Sub
 
     ''' <summary>
@@ -413,6 +420,7 @@ Public Class Form1
         Dim fm4 As Form4 = New Form4()
 
         fm4.ShowDialog()
+        fm4.Dispose()
         fm4 = Nothing
     End Sub
 

@@ -56,10 +56,11 @@ Public Class Form3
                 TempVal = ChangeStr
             End If
         Catch ex As Exception
-            ' If the conversion throws, the message is shown and the unconverted text still goes
-            ' on to NameSet.
+            ' If the conversion throws, the message is shown and ErrorF keeps the unconverted text
+            ' from NameSet.
             MsgBox(ex.Message)
             TempVal = ChangeStr
+            ErrorF = True
         End Try
         ' ConvertFormula returns a String when it succeeds and an Int32 error code when it fails,
         ' so the result is routed by its runtime type.
@@ -252,11 +253,11 @@ Public Class Form3
             If Ret = 6 Then
 
                 Try
-                    ' If the name does not exist, the exception is swallowed and the user is told
-                    ' nothing.
+                    ' If the name does not exist or cannot be deleted, the user is told why.
                     applicationObject9.ActiveWorkbook.Names.Item(TextBox1.Text).Delete()
 
                 Catch ex As Exception
+                    MsgBox(ex.Message)
                 End Try
 
             End If
@@ -275,9 +276,9 @@ Public Class Form3
             Catch ex As Exception
                 ChangeStr = ""
             End Try
-            If Len(ChangeStr) > 2 Then
-                ' This drops the "=", so "=Sheet1!$A$1" becomes "Sheet1!$A$1". A value of two
-                ' characters or fewer, such as "=1", clears the field instead.
+            If Len(ChangeStr) > 1 Then
+                ' This drops the "=", so "=Sheet1!$A$1" becomes "Sheet1!$A$1" and "=1" becomes "1".
+                ' An empty value clears the field instead.
                 TextBox2.Text = Mid(ChangeStr, 2, Len(ChangeStr) - 1)
             Else
                 TextBox2.Text = ""

@@ -55,6 +55,13 @@ Public Class Form1Tests
         Assert.Equal({"div", "rng", "twice"}, Book.Names.Cast(Of Object)().Select(Function(n) n.Name))
     End Sub
 
+    Private Shared Sub Settle()
+        For i As Integer = 1 To 20
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Next
+    End Sub
+
     Private Shared Sub Click(ByVal grid As DataGrid, ByVal row As Integer, ByVal column As Integer)
         Dim cell As Drawing.Rectangle = grid.GetCellBounds(row, column)
         grid.GetType().GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)})
@@ -98,6 +105,16 @@ Public Class Form1Tests
         Assert.Equal(New Drawing.Point(30, 40), again.DesktopLocation)
         Assert.Equal(60, again.DataGrid1.Height)
         Assert.False(again.CheckBox1.Checked)
+        ' The window manager minimizes the window a moment later.
+        again.WindowState = FormWindowState.Minimized
+        Settle()
+        Assert.Equal(FormWindowState.Minimized, again.WindowState)
+        again.Button4.PerformClick()
+        Dim restored As Form1 = OpenList()
+        Settle()
+        Assert.Equal(FormWindowState.Normal, restored.WindowState)
+        Assert.Equal(New Drawing.Point(30, 40), restored.DesktopLocation)
+        Assert.Equal(New Drawing.Size(700, 640), restored.Size)
     End Sub
 
     <Fact>
