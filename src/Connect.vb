@@ -127,11 +127,11 @@ Partial Public Class Connect
         If RemoveMode <> Extensibility.ext_DisconnectMode.ext_dm_HostShutdown Then
             OnBeginShutdown(custom)
         End If
-        applicationObject9 = Nothing
+        applicationObject = Nothing
     End Sub
     '------------------------------------------
     Public Sub OnConnection(ByVal application As Object, ByVal connectMode As Extensibility.ext_ConnectMode, ByVal addInInst As Object, ByRef custom As System.Array) Implements Extensibility.IDTExtensibility2.OnConnection
-        applicationObject9 = application
+        applicationObject = application
         addInInstance = addInInst
         If connectMode <> Extensibility.ext_ConnectMode.ext_cm_Startup Then
             OnStartupComplete(custom)
@@ -260,7 +260,7 @@ Partial Public Class Connect
 
     Private Sub menuw()
         'ワークシートのメニューに一時的なボタンを追加（OnBeginShutdownで削除）
-        MyCmdBar = applicationObject9.CommandBars("Worksheet Menu Bar").Controls.Add(Type:=MsoControlType.msoControlButton, Temporary:=True)
+        MyCmdBar = applicationObject.CommandBars("Worksheet Menu Bar").Controls.Add(Type:=MsoControlType.msoControlButton, Temporary:=True)
         MyCmdBar.Caption = "名前の編集"
     End Sub
 

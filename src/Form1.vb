@@ -460,7 +460,7 @@ Public Class Form1
         Dim MotV As Object 'ＯＢＪ
         ' This is taken outside the Try. With no active workbook the lookup below fails, MotStr
         ' becomes "", and the Add error is shown in a message box.
-        Dim workbookObject As Object = applicationObject9.ActiveWorkbook
+        Dim workbookObject As Object = applicationObject.ActiveWorkbook
         '最初に元のを検索
         Try
             Try
@@ -502,7 +502,7 @@ Public Class Form1
             iia(k) = 0
         Next
         n = 0
-        For Each nm In applicationObject9.ActiveWorkbook.Names
+        For Each nm In applicationObject.ActiveWorkbook.Names
             If n >= LimitNameNumber Then Exit For
             n += 1
             dstr = Mid(nm.Value, 2)
@@ -520,7 +520,7 @@ Public Class Form1
                 ElseIf IsNumeric(dstr) Then
                     k = 3
                 Else
-                    v = applicationObject9.Evaluate(nm.Value)
+                    v = applicationObject.Evaluate(nm.Value)
                 End If
             End If
             'エラー値は文字列で表示
@@ -556,7 +556,7 @@ Public Class Form1
             For Each row In t.Rows
                 If row("選択").Equals(True) Then
                     Try
-                        applicationObject9.ActiveWorkbook.Names.Item(row("名前")).Delete()
+                        applicationObject.ActiveWorkbook.Names.Item(row("名前")).Delete()
                     Catch ex As Exception
                     End Try
                 End If
@@ -588,8 +588,8 @@ Public Class Form1
                 If row.IsNull("名前") Then Continue For
                 nstr = row("名前")
                 dval = "=" & row(2)
-                If applicationObject9.Application.ReferenceStyle = Excel.XlReferenceStyle.xlA1 Then
-                    dval = applicationObject9.Application.ConvertFormula(dval, Excel.XlReferenceStyle.xlA1, Excel.XlReferenceStyle.xlR1C1)
+                If applicationObject.Application.ReferenceStyle = Excel.XlReferenceStyle.xlA1 Then
+                    dval = applicationObject.Application.ConvertFormula(dval, Excel.XlReferenceStyle.xlA1, Excel.XlReferenceStyle.xlR1C1)
                 End If
                 If TypeOf dval Is String Then
                     NameSet(nstr, dval, "")

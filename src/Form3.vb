@@ -44,7 +44,7 @@ Public Class Form3
 
 
         ErrorF = False
-        Dim tmpAppObj As Object = applicationObject9
+        Dim tmpAppObj As Object = applicationObject
         Try
             ' The name is always stored through RefersToR1C1, so A1-style input has to be
             ' converted first. In R1C1 mode the text is already in the right notation.
@@ -254,7 +254,7 @@ Public Class Form3
 
                 Try
                     ' If the name does not exist or cannot be deleted, the user is told why.
-                    applicationObject9.ActiveWorkbook.Names.Item(TextBox1.Text).Delete()
+                    applicationObject.ActiveWorkbook.Names.Item(TextBox1.Text).Delete()
 
                 Catch ex As Exception
                     MsgBox(ex.Message)
@@ -272,7 +272,7 @@ Public Class Form3
             Try
                 ' Name.Value comes back with a leading "=". A missing name throws here, and the
                 ' field is cleared.
-                ChangeStr = applicationObject9.ActiveWorkbook.Names.Item(WorkStr).Value
+                ChangeStr = applicationObject.ActiveWorkbook.Names.Item(WorkStr).Value
             Catch ex As Exception
                 ChangeStr = ""
             End Try
@@ -293,7 +293,7 @@ Public Class Form3
     ''' </summary>
     Private Sub NameSet(ByRef nstr As String, ByRef dstr As String, ByRef EqStr As String)
         Dim CellName As String
-        Dim ActiveBook As Object = applicationObject9.ActiveWorkbook
+        Dim ActiveBook As Object = applicationObject.ActiveWorkbook
         Try
             Try
                 '既に存在する定義かどうかを判定するために()値を取得

@@ -13,7 +13,7 @@ Module Module1
     Private muxx(MaxMuxx) As Boolean ' muxX = 0からMAXMUX-1 までの配列を宣言
     '----------------------------------------End
 
-    Public applicationObject9 As Object
+    Public applicationObject As Object
 
     '*********************************************************************************************************************
     '機能 入力された文字列から任意文字列の位置をinteger型で返す（検索開始位置を決定する）

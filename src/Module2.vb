@@ -27,9 +27,9 @@ Friend Module Module2
     Public SavedGdValues(4) As Integer
 
     Public Sub Setup_App_XEvent(ByRef mmform As Object)
-        ' Assigning the WithEvents field attaches the workbook handlers, so applicationObject9
+        ' Assigning the WithEvents field attaches the workbook handlers, so applicationObject
         ' must already hold the Excel Application.
-        myAppW.myAppQ = applicationObject9 'myAppQにExcelアプリケーションを設定します。
+        myAppW.myAppQ = applicationObject 'myAppQにExcelアプリケーションを設定します。
         myAppW.mform = mmform
     End Sub
     Public Sub Remove_App_XEvent()
