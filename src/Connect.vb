@@ -283,15 +283,15 @@ Partial Public Class Connect
 
 End Class
 Partial Public Class ExcelSelectionWatcher
-    Public WithEvents myAppQ As Microsoft.Office.Interop.Excel.Application
+    Public WithEvents myApp As Microsoft.Office.Interop.Excel.Application
     Public mform As Form3
-    Private Sub myAppQ_SheetSelectionChange_1(ByVal Sh As Object, ByVal Target As Microsoft.Office.Interop.Excel.Range) Handles myAppQ.SheetSelectionChange
+    Private Sub myApp_SheetSelectionChange(ByVal Sh As Object, ByVal Target As Microsoft.Office.Interop.Excel.Range) Handles myApp.SheetSelectionChange
         Dim st As String
         Dim tip As Object
-        tip = myAppQ.Selection.address
+        tip = myApp.Selection.address
         Try
-            If myAppQ.Application.ReferenceStyle = Microsoft.Office.Interop.Excel.XlReferenceStyle.xlR1C1 Then
-                st = myAppQ.Application.ConvertFormula(tip, 1, Microsoft.Office.Interop.Excel.XlReferenceStyle.xlR1C1)
+            If myApp.Application.ReferenceStyle = Microsoft.Office.Interop.Excel.XlReferenceStyle.xlR1C1 Then
+                st = myApp.Application.ConvertFormula(tip, Microsoft.Office.Interop.Excel.XlReferenceStyle.xlA1, Microsoft.Office.Interop.Excel.XlReferenceStyle.xlR1C1)
             Else
                 st = tip
             End If
@@ -300,7 +300,7 @@ Partial Public Class ExcelSelectionWatcher
             st = tip
         End Try
 
-        mform.TextBox4.Text = "=" & myAppQ.ActiveSheet.name & "!" & st
+        mform.TextBox4.Text = "=" & myApp.ActiveSheet.name & "!" & st
     End Sub
 End Class
 

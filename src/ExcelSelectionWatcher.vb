@@ -4,14 +4,13 @@ Imports Excel = Microsoft.Office.Interop.Excel
 
 Partial Class ExcelSelectionWatcher
     ''' <summary>
-    ''' Handles WorkbookActivate, not WorkbookOpen, so this runs each time any workbook gains
-    ''' focus, including repeats.
+    ''' Runs each time any workbook gains focus, including repeats.
     ''' </summary>
-    Private Sub myAppQ_WorkbookOpen(ByVal Wb As Microsoft.Office.Interop.Excel.Workbook) Handles myAppQ.WorkbookActivate
+    Private Sub myApp_WorkbookActivate(ByVal Wb As Microsoft.Office.Interop.Excel.Workbook) Handles myApp.WorkbookActivate
         mform.openwb(Wb)
     End Sub
 
-    Private Sub myAppQ_WorkbookDeactivate(ByVal Wb As Microsoft.Office.Interop.Excel.Workbook) Handles myAppQ.WorkbookDeactivate
+    Private Sub myApp_WorkbookDeactivate(ByVal Wb As Microsoft.Office.Interop.Excel.Workbook) Handles myApp.WorkbookDeactivate
         mform.closewb(Wb)
     End Sub
 

@@ -13,9 +13,9 @@ Friend Module Module2
 #End Region
     ''' <summary>
     ''' One watcher for the module; its handlers stay attached until Remove_App_XEvent clears
-    ''' myAppQ.
+    ''' myApp.
     ''' </summary>
-    Private myAppW As New ExcelSelectionWatcher    'ExcelSelectionWatcherのインスタンス化
+    Private myWatcher As New ExcelSelectionWatcher    'ExcelSelectionWatcherのインスタンス化
     Public xyPoint As System.Drawing.Point
     Public XSize As System.Drawing.Size
     Public XAveCheck As Boolean
@@ -29,12 +29,12 @@ Friend Module Module2
     Public Sub Setup_App_XEvent(ByRef mmform As Object)
         ' Assigning the WithEvents field attaches the workbook handlers, so applicationObject
         ' must already hold the Excel Application.
-        myAppW.myAppQ = applicationObject 'myAppQにExcelアプリケーションを設定します。
-        myAppW.mform = mmform
+        myWatcher.myApp = applicationObject 'myAppにExcelアプリケーションを設定します。
+        myWatcher.mform = mmform
     End Sub
     Public Sub Remove_App_XEvent()
         ' Clearing the field detaches the handlers; mform stays set.
-        myAppW.myAppQ = Nothing
+        myWatcher.myApp = Nothing
     End Sub
     '*********************************************************************************************************************
     '機能 入力された日付文字列をXML用暗号化する
