@@ -433,9 +433,9 @@ Public Class Form1
         fm3.TextBox1.Text = s1
         fm3.TextBox2.Text = s2
         Me.TopMost = False
-        ' This form hides rather than closes. zObj gives Form3 the instance to return to.
+        ' This form hides rather than closes. ListForm gives Form3 the instance to return to.
         Me.Hide()
-        fm3.zObj = Me
+        fm3.ListForm = Me
         fm3.Show()
     End Sub
 

@@ -14,16 +14,16 @@ Public Class Form3
     ''' <summary>
     ''' This must be set before the dialog is shown, because Button3 uses it without a check.
     ''' </summary>
-    Public zObj As Name_Edit2.Form1
+    Public ListForm As Name_Edit2.Form1
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
 
         Dim TempVal As Object
         Dim ErrorF As Boolean
         Dim ChangeStr As String
-        Dim StrValue As String
+        Dim NameStr As String
         If TextBox1.Text.Length > 0 Then
-            StrValue = TextBox1.Text
+            NameStr = TextBox1.Text
         Else
             MsgBox("名前が設定されていません", , "エラー")
             Exit Sub
@@ -44,13 +44,12 @@ Public Class Form3
 
 
         ErrorF = False
-        Dim tmpAppObj As Object = applicationObject
         Try
             ' The name is always stored through RefersToR1C1, so A1-style input has to be
             ' converted first. In R1C1 mode the text is already in the right notation.
-            If tmpAppObj.Application.ReferenceStyle = Excel.XlReferenceStyle.xlA1 Then
+            If applicationObject.Application.ReferenceStyle = Excel.XlReferenceStyle.xlA1 Then
                 'A1参照形式の場合
-                TempVal = tmpAppObj.Application.ConvertFormula(Formula:=ChangeStr, fromReferenceStyle:=Excel.XlReferenceStyle.xlA1, toReferenceStyle:=Excel.XlReferenceStyle.xlR1C1)
+                TempVal = applicationObject.Application.ConvertFormula(Formula:=ChangeStr, fromReferenceStyle:=Excel.XlReferenceStyle.xlA1, toReferenceStyle:=Excel.XlReferenceStyle.xlR1C1)
             Else
                 'R1C1参照形式の場合
                 TempVal = ChangeStr
@@ -67,7 +66,7 @@ Public Class Form3
         If TempVal.GetType.Name = "String" AndAlso ErrorF = False Then
             Try
                 ' EqStr is empty because ChangeStr already begins with "=".
-                NameSet(StrValue, TempVal, "")
+                NameSet(NameStr, TempVal, "")
             Catch exc As Exception
                 MsgBox(exc.Message)
             End Try
@@ -76,7 +75,6 @@ Public Class Form3
         Else
             MsgBox("予期しないエラー" & vbCrLf & "以下の項目をどうか開発先まで報告してください。" & vbCrLf & "予期せぬエラー(" + "F1L12" & TempVal.GetType.Name, , "予期しないエラー")
         End If
-        tmpAppObj = Nothing
 
     End Sub
     Private Function CVErrNumToMsg(ByVal inObj As Object) As Object
@@ -106,9 +104,9 @@ Public Class Form3
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' The parent dialog is shown and its list reloaded before this form closes, so that it
         ' reflects any names added or deleted.
-        zObj.Show()
-        zObj.TopMost = True
-        zObj.Name_Data_Load()
+        ListForm.Show()
+        ListForm.TopMost = True
+        ListForm.Name_Data_Load()
         Me.Close()
     End Sub
 
@@ -249,8 +247,7 @@ Public Class Form3
         If WorkStr <> "" Then
             Dim Ret As MsgBoxResult
             Ret = MsgBox("[" + WorkStr + "]を削除しますか？", MsgBoxStyle.YesNo, "名前の削除")
-            ' 6 is the Yes result.
-            If Ret = 6 Then
+            If Ret = MsgBoxResult.Yes Then
 
                 Try
                     ' If the name does not exist or cannot be deleted, the user is told why.
@@ -292,17 +289,17 @@ Public Class Form3
     ''' throw, and the resulting empty string forces the Add.
     ''' </summary>
     Private Sub NameSet(ByRef nstr As String, ByRef dstr As String, ByRef EqStr As String)
-        Dim CellName As String
+        Dim CurrentValue As String
         Dim ActiveBook As Object = applicationObject.ActiveWorkbook
         Try
             Try
                 '既に存在する定義かどうかを判定するために()値を取得
-                CellName = ActiveBook.Names.Item(nstr).Value
+                CurrentValue = ActiveBook.Names.Item(nstr).Value
             Catch ex As Exception
-                CellName = ""
+                CurrentValue = ""
             End Try
             ' Both sides carry the leading "=", so the comparison is made on complete definitions.
-            If CellName <> EqStr + dstr Then
+            If CurrentValue <> EqStr + dstr Then
                 Try
                     ActiveBook.Names.Add(Name:=nstr, RefersToR1C1:=EqStr + dstr)
                 Catch exl As Exception
