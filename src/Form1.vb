@@ -36,33 +36,32 @@ Public Class Form1
     ''' <summary>
     ''' Indexes 1 to 4 are used, matching the grid numbers and the kind stored in TextBox1.
     ''' </summary>
-    Dim iia(4) As Integer
+    Dim NameCount(4) As Integer
 
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Call Name_Data_Load()
 
-        Dim s1, s2 As String
-        ' The first of iia(1) to iia(4) above zero picks the starting grid, at row 0. "0" matches
-        ' no kind, so Get_Selected_Data then returns empty strings.
-        If iia(1) > 0 Then
+        Dim s1 As String
+        ' The first of NameCount(1) to NameCount(4) above zero picks the starting grid, at row 0.
+        ' "0" matches no kind, so Get_Selected_Data then returns empty strings.
+        If NameCount(1) > 0 Then
             s1 = "1"
-        ElseIf iia(2) > 0 Then
+        ElseIf NameCount(2) > 0 Then
             s1 = "2"
-        ElseIf iia(3) > 0 Then
+        ElseIf NameCount(3) > 0 Then
             s1 = "3"
-        ElseIf iia(4) > 0 Then
+        ElseIf NameCount(4) > 0 Then
             s1 = "4"
         Else
             s1 = "0"
         End If
-        s2 = "0"
 
         TextBox1.Text = s1
-        TextBox2.Text = s2
+        TextBox2.Text = "0"
         '************************************
         'ウィンドウサイズ復元
-        If Module2.xyPoint.X <> -32000 OrElse Module2.XWindowState <> 0 Then
+        If Module2.xyPoint.X <> -32000 OrElse Module2.XWindowState <> FormWindowState.Normal Then
 
             ' CheckBox1 is still unchecked here, so setting Size does not trigger AveOpen. The
             ' saved grid heights survive unless XAveCheck turns even spacing back on just below.
@@ -116,13 +115,10 @@ Public Class Form1
     ''' </summary>
     Private Sub Get_Selected_Data(ByRef NameStr As String, ByRef ValStr As String)
         Dim i, r1 As Integer
-        Dim s1, s2 As String
 
 
-        s1 = TextBox1.Text
-        s2 = TextBox2.Text
-        i = CInt(s1)
-        r1 = CInt(s2)
+        i = CInt(TextBox1.Text)
+        r1 = CInt(TextBox2.Text)
 
 
         Select Case i
@@ -148,11 +144,9 @@ Public Class Form1
         '******************************************
         'ウィンドウサイズ保存
 
-        Dim Lval1 As Integer = 1
-        Dim lval2 As Boolean = False
         ' The saved values below are read back in Form1_Load. That restore is skipped when
-        ' xyPoint.X is -32000 and XWindowState is 0.
-        Call Set_MuxF(lval1, lval2)
+        ' xyPoint.X is -32000 and XWindowState is Normal.
+        Call Set_MuxF(1, False)
         '****************************************
         '位置とサイズゲット
         Module2.xyPoint = Me.DesktopLocation '位置ゲット
@@ -457,15 +451,13 @@ Public Class Form1
     ''' </summary>
     Private Sub NameSet(ByRef nstr As String, ByRef dstr As String, ByRef EqStr As String)
         Dim MotStr As String '元の文字列
-        Dim MotV As Object 'ＯＢＪ
         ' This is taken outside the Try. With no active workbook the lookup below fails, MotStr
         ' becomes "", and the Add error is shown in a message box.
         Dim workbookObject As Object = applicationObject.ActiveWorkbook
         '最初に元のを検索
         Try
             Try
-                MotV = workbookObject.Names.Item(nstr)
-                MotStr = MotV.Value
+                MotStr = workbookObject.Names.Item(nstr).Value
             Catch ex As Exception
                 MotStr = ""
             End Try
@@ -475,12 +467,12 @@ Public Class Form1
                 Try
                     workbookObject.Names.Add(Name:=nstr, RefersToR1C1:=(EqStr & dstr))
                 Catch ex As Exception
-                    MsgBox((ex.Message))
+                    MsgBox(ex.Message)
                 End Try
             End If
 
         Catch ex As Exception
-            MsgBox((ex.Message))
+            MsgBox(ex.Message)
         End Try
         workbookObject = Nothing
 
@@ -490,7 +482,8 @@ Public Class Form1
     ''' <summary>
     ''' Reads the active workbook's names in order, at most LimitNameNumber of them, into the grid of
     ''' their kind: 1 参照範囲, 2 文字列, 3 数値, 4 計算式. Row r of kind k also goes into NameA to
-    ''' NameD as (r, 0) the name and (r, 1) the definition without "="; iia(k) counts the rows.
+    ''' NameD as (r, 0) the name and (r, 1) the definition without "="; NameCount(k) counts the
+    ''' rows.
     ''' </summary>
     Public Sub Name_Data_Load()
         Dim k, n As Integer
@@ -499,7 +492,7 @@ Public Class Form1
         For k = 1 To 4
             tCusts(k - 1).Clear()
             Array.Clear(Choose(k, NameA, NameB, NameC, NameD), 0, (LimitNameNumberP + 1) * 3)
-            iia(k) = 0
+            NameCount(k) = 0
         Next
         n = 0
         For Each nm In applicationObject.ActiveWorkbook.Names
@@ -526,9 +519,9 @@ Public Class Form1
             'エラー値は文字列で表示
             If TypeOf v Is Integer Then v = CVErrNumToMsg(v)
             Dim names(,) As Object = Choose(k, NameA, NameB, NameC, NameD)
-            names(iia(k), 0) = nm.Name
-            names(iia(k), 1) = dstr
-            iia(k) += 1
+            names(NameCount(k), 0) = nm.Name
+            names(NameCount(k), 1) = dstr
+            NameCount(k) += 1
             If k = 1 OrElse k = 4 Then
                 tCusts(k - 1).Rows.Add(False, nm.Name, dstr, v)
             Else
