@@ -75,7 +75,7 @@ Public Class Form3Tests
 
     <Fact>
     Public Sub DeleteAfterYesDeletesTheName()
-        Dim seen = Answering(Sub() f3.Button29.PerformClick(), "No")
+        Answering(Sub() f3.Button29.PerformClick(), "No")
         Assert.Equal(1, Book.Names.Count)
         Answering(Sub() f3.Button29.PerformClick(), "Yes")
         Assert.Equal(0, Book.Names.Count)
